@@ -675,7 +675,7 @@ Public Class Form1
 		' in, open product links, search the next keyword or click the next tag button, read the
 		' tag detail, then return to the list. Each step ends by clicking or navigating, and the
 		' Finally re-arms Timer1 for the next page.
-		Dim document As HTMLDocument = Nothing
+		Dim document As mshtml.HTMLDocument = Nothing
 		Dim htmlform As HTMLFormElement = Nothing
 		Dim elements As IHTMLElementCollection = Nothing
 		Dim ERROR_TEXT As String = "このページは表示できません"
@@ -1359,7 +1359,7 @@ Retry1:
 				For Each fn As String In files
 					Dim aFileName As String
 					Try
-						aFileName = fn.Substring(fn.LastIndexOf("\") + 1)
+						aFileName = System.IO.Path.GetFileName(fn)
 						web.UploadFile(f & aFileName, fn)
 						System.IO.File.Delete(fn)
 					Catch ex As Exception
