@@ -11,8 +11,11 @@ Public Class HtmlUtil
 	''' </summary>
 	Public Shared Function SetHtmlTextArea(ByVal document As HTMLDocument, ByVal name As String, ByVal value As String) As Boolean
 		Dim element As IHTMLElement = document.getElementById(name)
-		If element Is Nothing AndAlso document.getElementsByName(name).length > 0 Then
-			element = document.getElementsByName(name).item(0)
+		If element Is Nothing Then
+			Dim named As IHTMLElementCollection = document.getElementsByName(name)
+			If named.length > 0 Then
+				element = named.item(0)
+			End If
 		End If
 		If TypeOf element Is HTMLInputElement Then
 			DirectCast(element, HTMLInputElement).value = value

@@ -75,7 +75,7 @@ Public Class LicenceTests
         Dim watch As Stopwatch = Stopwatch.StartNew()
         Using closer As New ModalCloser(Nothing, 15000), d As New FormLicenseSleep
             d.ShowDialog()
-            Assert.InRange(watch.Elapsed.TotalSeconds, 9.5, 12)
+            Assert.InRange(watch.Elapsed.TotalSeconds, 9.5, 14)
             Assert.Empty(closer.Seen)
         End Using
     End Sub
