@@ -1,7 +1,8 @@
 ' STAND-IN: the mshtml interop types of Internet Explorer, which do not exist on Linux. Only the
 ' interfaces and members that Form1 and HtmlUtil call are declared, and nothing implements them:
 ' there is no page engine here. On Windows the real interop assembly takes this one's place;
-' under Mono, WebBrowser.Document.DomDocument throws, so no document of these types is reached.
+' under Mono, WebBrowser loads no page and its Document stays Nothing, so no document of these
+' types is reached.
 
 ''' <summary>
 ''' The members that every element of the page shares.
