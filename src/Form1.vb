@@ -198,6 +198,8 @@ Public Class Form1
 			Me.maxCount = userList.GetLongLength(0)
 		Catch ex As Exception
 			MessageBox.Show("keyword.txt が見つからないか、読み込みに失敗しました。")
+			' An unread file counts as an empty list, so a run ends instead of failing on it.
+			Me.userList = New String() {}
 		End Try
 
 		Try
@@ -1084,7 +1086,7 @@ CONTINUE2:
 	Private Const MOUSEEVENTF_RIGHTDOWN As Integer = &H8
 	Private Const MOUSEEVENTF_RIGHTUP As Integer = &H10
 
-	Private Declare Ansi Sub mouse_event Lib "user32" (ByVal dwFlags As Long, ByVal dx As Long, ByVal dy As Long, ByVal cButtons As Long, ByVal dwExtraInfo As Long)
+	Private Declare Ansi Sub mouse_event Lib "user32" (ByVal dwFlags As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal cButtons As Integer, ByVal dwExtraInfo As IntPtr)
 
 	Private Sub SetMouseMove()
 		' Screen coordinates, not form coordinates.
@@ -1313,8 +1315,8 @@ CONTINUE2:
 						End If
 					End Try
 				End If
-				' ff keeps the base so that each retry rebuilds f from it. A failed MKD, such as
-				' on an existing folder, moves to the next number and tries again.
+				' ff keeps the base so that each retry rebuilds f from it. An MKD refused with 550,
+				' as on an existing folder, moves to the next number and tries again.
 				Dim ff As String = f
 Retry1:
 				'未使用のフォルダ番号を探す
@@ -1338,6 +1340,12 @@ Retry1:
 					DebugUtil.DebugWriter("SEND:" & f & vbCrLf & ex.ToString)
 					If Not ex.GetType.Equals(GetType(System.Net.WebException)) Then
 						DebugUtil.CatchException(ex)
+					End If
+					' Any other failure, such as a refused login or no server, goes to the outer
+					' Catch and skips the upload.
+					Dim reply As System.Net.FtpWebResponse = TryCast(TryCast(ex, System.Net.WebException)?.Response, System.Net.FtpWebResponse)
+					If reply Is Nothing OrElse reply.StatusCode <> System.Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
+						Throw
 					End If
 					ftpDirectoryIndex += 1
 					GoTo Retry1

@@ -66,11 +66,22 @@ Public Class RunTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RunWithoutAKeywordFileGoesOnWithAnEmptyList()
+        WriteFile("Incomes/ftp.txt", "user,pass,127.0.0.1/www,example.com")
+        Using closer As New ModalCloser(), f As New Form1
+            Run(f, "Button1_Click_1", f.Button1, EventArgs.Empty)
+            Assert.EndsWith(" [ 0/0 ]", f.Text)
+            Assert.Equal("http://incomes-plus.jp/affiliater_pc/login.php", GetField(f, "readerUrl"))
+            f.Timer1.Enabled = False
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Reads the files as a run does, then publishes count collected items of the keyword バッグ
-    ''' into a new folder on the server, whose name it returns.
+    ''' into a new folder on the server, whose name it returns, logging in with the password.
     ''' </summary>
-    Private Function Publish(count As Integer, ParamArray existing() As String) As String
+    Private Function Publish(count As Integer, password As String, ParamArray existing() As String) As String
         Dim base As String = Path.GetRandomFileName()
         For Each folder As String In existing.Prepend("")
             Directory.CreateDirectory(Path.Combine(Server.Root, base, folder))
@@ -79,7 +90,7 @@ Public Class RunTests
         Settings.UsePassive = True
         Settings.ShowErrorMessage = True
         WriteFile("Incomes/Keyword.txt", "バッグ")
-        WriteFile("Incomes/ftp.txt", $"user,pass,127.0.0.1:{Server.Port}/{base},example.com/pub")
+        WriteFile("Incomes/ftp.txt", $"user,{password},127.0.0.1:{Server.Port}/{base},example.com/pub")
         Using closer As New ModalCloser(), f As New Form1
             Run(f, "ReadUserInfo")
             SetField(f, "currentIndex", 0L)
@@ -89,15 +100,15 @@ Public Class RunTests
                 CType(GetField(f, "linkPriceList"), ArrayList).Add(i & ",980")
             Next
             Run(f, "DoFTP")
-            ' The trial's end message alone: an error would show a box of its own.
-            Assert.Single(closer.Seen)
+            ' The trial's end message, after a box of its own for each error.
+            Assert.Equal(If(password = "pass", 1, 2), closer.Seen.Count)
         End Using
         Return Path.Combine(Server.Root, base)
     End Function
 
     <Fact>
     Public Sub PublishingUploadsPagedHtmlIntoTheNextFolderAndRecordsTheKeyword()
-        Dim folder As String = Path.Combine(Publish(25), "1")
+        Dim folder As String = Path.Combine(Publish(25, "pass"), "1")
         Dim pages() As String = {"index.html", "index2.html", "index3.html"}
         Assert.Equal(pages, Directory.GetFiles(folder).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(p) p))
         pages = pages.Select(Function(p) File.ReadAllText(Path.Combine(folder, p), SJIS)).ToArray()
@@ -117,9 +128,15 @@ Public Class RunTests
     <Fact>
     Public Sub FolderSearchSkipsTheNumbersTheServerAlreadyLists()
         Settings.IsMakeFTPDirSearch = True
-        Dim base As String = Publish(1, "1", "2")
+        Dim base As String = Publish(1, "pass", "1", "2")
         Assert.True(File.Exists(Path.Combine(base, "3", "index.html")))
         Assert.Equal("3", ReadFile("ftpDirectoryIndex.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub PublishingWithARefusedLoginGivesUpInsteadOfTryingFolderAfterFolder()
+        Assert.Empty(Directory.GetDirectories(Publish(1, "wrong")))
+        Assert.Equal("1", ReadFile("ftpDirectoryIndex.txt"))
     End Sub
 
     <Fact>
