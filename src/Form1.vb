@@ -112,7 +112,7 @@ Public Class Form1
 	''' <summary>
 	''' "keyword,http address" lines for each keyword that produced pages, saved to RegistList.txt.
 	''' </summary>
-	Private pastKeywordList2 As String = ""
+	Private registList As String = ""
 
 	''' <summary>
 	''' Number of the remote folder that receives the next pages; loaded from and saved to
@@ -292,7 +292,7 @@ Public Class Form1
 			' RegistList.txt receives the published addresses. The folder number below reaches
 			' WriteAllText through implicit conversion as plain decimal text, which matches
 			' Integer.Parse in ReadUserInfo.
-			System.IO.File.WriteAllText(Application.StartupPath + "\RegistList.txt", pastKeywordList2, Me.TEXT_ENCODING)
+			System.IO.File.WriteAllText(Application.StartupPath + "\RegistList.txt", registList, Me.TEXT_ENCODING)
 
 			'ftpDirectoryIndexを書き込む
 			System.IO.File.WriteAllText(Application.StartupPath + "\ftpDirectoryIndex.txt", Me.ftpDirectoryIndex, Me.TEXT_ENCODING)
@@ -769,9 +769,9 @@ Public Class Form1
 				linkPriceList = New ArrayList
 
 				elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("a")
-				For Each element2 As HTMLAnchorElement In elements
-					If element2.innerText = "商品リンク" Then
-						element2.click()
+				For Each element As HTMLAnchorElement In elements
+					If element.innerText = "商品リンク" Then
+						element.click()
 						Exit For
 					End If
 				Next
@@ -787,7 +787,7 @@ Public Class Form1
 					listUrl = url
 					elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("Input")
 					Dim cnt As Integer = 0
-					For Each element2 As HTMLInputElement In elements
+					For Each element As HTMLInputElement In elements
 						cnt += 1
 						' Elements before parentLinkIndex are skipped, and the index grows by one
 						' for each element examined. Example: clicking the third Input leaves 3;
@@ -797,10 +797,10 @@ Public Class Form1
 							'continue
 						Else
 							parentLinkIndex += 1
-							If element2.value = "タグ発行" Then
+							If element.value = "タグ発行" Then
 								' The row HTML two levels up is compared with each collected
 								' title. An empty collected title matches every row.
-								Dim parentHtml As String = element2.parentElement.parentElement.outerHTML
+								Dim parentHtml As String = element.parentElement.parentElement.outerHTML
 								Dim find As Boolean = False
 								For Each targetItem As String In linkTitleList
 									If parentHtml.Contains(targetItem) Then
@@ -810,7 +810,7 @@ Public Class Form1
 								Next
 								If Not find Then
 									currentPrice = ""
-									element2.click()
+									element.click()
 									Exit Sub
 								End If
 							End If
@@ -819,10 +819,10 @@ Public Class Form1
 					' Every button on this page has been handled, so the next page of 30 opens
 					' with the cursor reset; when there is no next page, the keyword is published.
 					elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("a")
-					For Each element2 As HTMLAnchorElement In elements
-						If Not element2.innerText Is Nothing AndAlso element2.innerText.StartsWith("次の30件") Then
+					For Each element As HTMLAnchorElement In elements
+						If Not element.innerText Is Nothing AndAlso element.innerText.StartsWith("次の30件") Then
 							parentLinkIndex = 0
-							element2.click()
+							element.click()
 							Exit Sub
 						End If
 					Next
@@ -861,8 +861,8 @@ Public Class Form1
 							' Split on CR only; Trim removes the LF left at the start of each
 							' piece. A repeat is blanked, and WriteUserInfo drops it from the file
 							' when IsDeleteKeyword is on.
-							For Each строка As String In Me.pastKeywordList.Split(New Char() {vbCr})
-								If keyword.Equals(строка.Trim) Then
+							For Each pastKeyword As String In Me.pastKeywordList.Split(New Char() {vbCr})
+								If keyword.Equals(pastKeyword.Trim) Then
 									keyword = ""
 									userList(currentIndex) = ""
 									WriteUserInfo()
@@ -907,9 +907,9 @@ Public Class Form1
 					elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("Input")
 					' The results come back on item_tag.php with the box filled, which sends the
 					' next pass into the results branch.
-					For Each element2 As HTMLInputElement In elements
-						If element2.value = "検索" Then
-							element2.click()
+					For Each element As HTMLInputElement In elements
+						If element.value = "検索" Then
+							element.click()
 							Exit For
 						End If
 					Next
@@ -1146,38 +1146,38 @@ CONTINUE2:
 					itemHtml = itemHtml.Replace("%ASP%", item)
 					itemHtml = itemHtml.Replace("%KEYWORD%", userList(currentIndex))
 					itemHtml = itemHtml.Replace("%ITEM%", body)
-					Dim pageding As String = ""
-					Dim bl As Boolean = False, isEnd As Boolean = False
-					' bl means first page and isEnd means last page. The first page gets no back
-					' link, the last gets no next link, and page 2 links back to index.html.
+					Dim paging As String = ""
+					Dim isFirst As Boolean = False, isEnd As Boolean = False
+					' The first page gets no back link, the last gets no next link, and page 2 links
+					' back to index.html.
 					If i = linkItemList.Count - 1 Then
 						If page = 1 Then
-							bl = True
+							isFirst = True
 							isEnd = True
 						Else
-							bl = False
+							isFirst = False
 							isEnd = True
 						End If
 					Else
 						If page = 1 Then
-							bl = True
+							isFirst = True
 							isEnd = False
 						Else
-							bl = False
+							isFirst = False
 							isEnd = False
 						End If
 					End If
-					If Not bl Then
+					If Not isFirst Then
 						If page = 2 Then
-							pageding &= "<a href=""index.html"">前へ</a>　"
+							paging &= "<a href=""index.html"">前へ</a>　"
 						Else
-							pageding &= "<a href=""index" & page - 1 & ".html"">前へ</a>　"
+							paging &= "<a href=""index" & page - 1 & ".html"">前へ</a>　"
 						End If
 					End If
 					If Not isEnd Then
-						pageding &= "<a href=""index" & page + 1 & ".html"">次へ</a>"
+						paging &= "<a href=""index" & page + 1 & ".html"">次へ</a>"
 					End If
-					itemHtml = itemHtml.Replace("%PAGING%", pageding)
+					itemHtml = itemHtml.Replace("%PAGING%", paging)
 					Dim fileWriteName As String
 					If page = 1 Then
 						fileWriteName = "index.html"
@@ -1386,7 +1386,7 @@ Retry1:
 		Me.pastKeywordList &= userList(currentIndex) & vbCrLf
 		If linkItemList.Count > 0 Then
 			f = f.Replace(ftp(2), ftp(3))
-			Me.pastKeywordList2 &= userList(currentIndex) & ",http://" & f.Replace("ftp://", "") & vbCrLf
+			Me.registList &= userList(currentIndex) & ",http://" & f.Replace("ftp://", "") & vbCrLf
 		End If
 		WriteUserInfo()
 		' The admin page makes DoNext3 reset the lists and search the next keyword.
