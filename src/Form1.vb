@@ -678,7 +678,6 @@ Public Class Form1
 		' tag detail, then return to the list. Each step ends by clicking or navigating, and the
 		' Finally re-arms Timer1 for the next page.
 		Dim document As mshtml.HTMLDocument = Nothing
-		Dim htmlform As HTMLFormElement = Nothing
 		Dim elements As IHTMLElementCollection = Nothing
 		Dim ERROR_TEXT As String = "このページは表示できません"
 
@@ -690,17 +689,17 @@ Public Class Form1
 			document = WebBrowser1.Document.DomDocument
 			Application.DoEvents()
 			'2016/09/11 エラーの場合は、再読み込み
-			If DirectCast(document, mshtml.DispHTMLDocument).title.Contains(ERROR_TEXT) Then
+			If document.title.Contains(ERROR_TEXT) Then
 				' currentIndex is stepped back so that the keyword loop's increment lands on this
 				' keyword again after the reload.
 				currentIndex = currentIndex - 1
 				DoUrl(readerUrl)
 				Exit Sub
 			End If
-			Dim url As String = DirectCast(document, mshtml.DispHTMLDocument).url
+			Dim url As String = document.url
 			Dim orgBody As String = ""
-			If Not DirectCast(document, mshtml.DispHTMLDocument).body Is Nothing Then
-				orgBody = DirectCast(document, mshtml.DispHTMLDocument).body.innerText
+			If Not document.body Is Nothing Then
+				orgBody = document.body.innerText
 			End If
 			' The URL fragments are distinct: item_tag.php does not occur inside
 			' item_tag_detail.php, so the detail page is never taken for the list.
@@ -732,7 +731,7 @@ Public Class Form1
 				' The button is pressed with a real mouse click. The form is shrunk to 200 by 200
 				' at the screen's top-left and the button scrolled into view so that the fixed
 				' cursor point set by SetMouseMove lands on it; changing either breaks login.
-				Dim ele As HTMLInputElement = DirectCast(document, mshtml.DispHTMLDocument).getElementById("commit")
+				Dim ele As HTMLInputElement = document.getElementById("commit")
 				If Not ele Is Nothing Then
 					Application.DoEvents()
 					Me.WindowState = FormWindowState.Normal
@@ -768,7 +767,7 @@ Public Class Form1
 				linkItemList = New ArrayList
 				linkPriceList = New ArrayList
 
-				elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("a")
+				elements = document.getElementsByTagName("a")
 				For Each element As HTMLAnchorElement In elements
 					If element.innerText = "商品リンク" Then
 						element.click()
@@ -779,13 +778,13 @@ Public Class Form1
 			ElseIf url.Contains("http://incomes-plus.jp/affiliater_pc/admin/item_tag.php") Then
 				'5.ページが切り替わったら、下記のリンクをクリック
 				'検索キーワードを入れる
-				Dim textFocusElement As HTMLTextAreaElement = DirectCast(document, mshtml.DispHTMLDocument).getElementById("search_data[item_name]")
+				Dim textFocusElement As HTMLTextAreaElement = document.getElementById("search_data[item_name]")
 				' A filled box means results are showing. An empty box, or a body containing this
 				' marker text, goes to the Else branch, which picks and searches the next keyword.
 				If textFocusElement.value <> "" AndAlso Not orgBody.Contains("該当：件（/ページ）") Then
 					'検索結果
 					listUrl = url
-					elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("Input")
+					elements = document.getElementsByTagName("Input")
 					Dim cnt As Integer = 0
 					For Each element As HTMLInputElement In elements
 						cnt += 1
@@ -818,7 +817,7 @@ Public Class Form1
 					Next
 					' Every button on this page has been handled, so the next page of 30 opens
 					' with the cursor reset; when there is no next page, the keyword is published.
-					elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("a")
+					elements = document.getElementsByTagName("a")
 					For Each element As HTMLAnchorElement In elements
 						If Not element.innerText Is Nothing AndAlso element.innerText.StartsWith("次の30件") Then
 							parentLinkIndex = 0
@@ -904,7 +903,7 @@ Public Class Form1
 					'
 
 					'"検索"をクリック
-					elements = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("Input")
+					elements = document.getElementsByTagName("Input")
 					' The results come back on item_tag.php with the box filled, which sends the
 					' next pass into the results branch.
 					For Each element As HTMLInputElement In elements
@@ -922,7 +921,7 @@ Public Class Form1
 				'       選択する場合は、"インカムスリニューアル"をセット
 				'＊＊７（省略可）．検索し終わると、select_data[code_id]というIDのドロップダウンが現れる
 				'       選択する場合は、"インカムスリニューアル"をセット
-				Dim mediaElement As HTMLSelectElement = DirectCast(document, mshtml.DispHTMLDocument).getElementById("select_data[media_id]")
+				Dim mediaElement As HTMLSelectElement = document.getElementById("select_data[media_id]")
 				' Each optional dropdown is set and confirmed, one per page load, before the tag
 				' is read. If the media dropdown is missing, control falls to CONTINUE2 and
 				' nothing is collected.
@@ -934,7 +933,7 @@ Public Class Form1
 						Call HtmlUtil.ClickInputElement(document, "←(1)メディア選択")
 						Exit Sub
 					Else
-						Dim codeElement As HTMLSelectElement = DirectCast(document, mshtml.DispHTMLDocument).getElementById("select_data[code_id]")
+						Dim codeElement As HTMLSelectElement = document.getElementById("select_data[code_id]")
 						If codeElement Is Nothing Then
 						ElseIf codeElement.value = "" Then
 							Call HtmlUtil.SetSelectOption(document, "select_data[code_id]", "インカムスリニューアル")
@@ -947,7 +946,7 @@ Public Class Form1
 							Try
 								' The first TextArea holds the tag, which is unescaped for angle
 								' brackets only. Title and price come from mainContents.
-								Dim textElement As HTMLTextAreaElement = DirectCast(document, mshtml.DispHTMLDocument).getElementsByTagName("TextArea").item(0)
+								Dim textElement As HTMLTextAreaElement = document.getElementsByTagName("TextArea").item(0)
 								If textElement Is Nothing Then
 									GoTo CONTINUE2
 								Else
@@ -955,7 +954,7 @@ Public Class Form1
 									body = body.Replace("&lt;", "<")
 									body = body.Replace("&gt;", ">")
 									currentPrice = ""
-									Dim div As HTMLDivElement = DirectCast(document, mshtml.DispHTMLDocument).getElementById("mainContents")
+									Dim div As HTMLDivElement = document.getElementById("mainContents")
 									If div Is Nothing Then
 										GoTo CONTINUE2
 									End If
@@ -1184,7 +1183,7 @@ CONTINUE2:
 					Else
 						fileWriteName = "index" & page & ".html"
 					End If
-					System.IO.File.WriteAllText(Application.StartupPath & "\Temp\" & fileWriteName, itemHtml, System.Text.Encoding.GetEncoding("Shift-JIS"))
+					System.IO.File.WriteAllText(Application.StartupPath & "\Temp\" & fileWriteName, itemHtml, Me.TEXT_ENCODING)
 					itemHtml = ""
 					body = ""
 					page = page + 1
@@ -1253,9 +1252,7 @@ CONTINUE2:
 								End If
 							Next
 						Else
-							Dim dt As DateTime = DateTime.Now
-
-							DebugUtil.DebugWriter(dt.ToString)
+							DebugUtil.DebugWriter(DateTime.Now.ToString)
 
 							DebugUtil.DebugWriter("BEFORE>" & ftpDirectoryIndex)
 

@@ -69,7 +69,3 @@ End Interface
 Public Interface HTMLDivElement
 	Inherits IHTMLElement
 End Interface
-
-Public Interface HTMLFormElement
-	Inherits IHTMLElement
-End Interface
