@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 4: the help dialog.
+''' The help dialog.
 ''' </summary>
 Public Class HelpDialogTests
     Inherits StartFolderTest

@@ -1,7 +1,7 @@
 Imports mshtml
 
 ''' <summary>
-''' Issue 5: HtmlUtil's three calls, on a small page built here.
+''' HtmlUtil's three calls, on a small page built here.
 ''' </summary>
 Public Class HtmlUtilTests
 

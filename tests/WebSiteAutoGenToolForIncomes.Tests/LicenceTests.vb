@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 3: the licence check at start, the trial counter and the licence dialogs.
+''' The licence check at start, the trial counter and the licence dialogs.
 ''' </summary>
 Public Class LicenceTests
     Inherits StartFolderTest

@@ -37,7 +37,7 @@ Public Class FtpServer
 End Class
 
 ''' <summary>
-''' Issue 5: the start of a run, publishing by FTP and the keyword file.
+''' The start of a run, publishing by FTP and the keyword file.
 ''' </summary>
 Public Class RunTests
     Inherits StartFolderTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 2: the settings dialog, DebugUtil and ToolListUtil.
+''' The settings dialog, DebugUtil and ToolListUtil.
 ''' </summary>
 Public Class SettingsDialogTests
     Inherits StartFolderTest
