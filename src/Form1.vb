@@ -1123,7 +1123,7 @@ CONTINUE2:
 			DebugUtil.CatchException(ex)
 		End Try
 		Try
-			Dim item As String = "インカムス"
+			Dim aspName As String = "インカムス"
 			Dim body As String = "", itemHtml As String = ""
 			Dim cnt As Integer = 0, page As Integer = 1
 			' Example: 25 items with PagingTarget 10 give index.html (items 1 to 10), index2.html
@@ -1142,7 +1142,7 @@ CONTINUE2:
 				If cnt >= My.Settings.PagingTarget OrElse i = linkItemList.Count - 1 Then
 					'ファイルに書き込む
 					itemHtml = Me.templateBody
-					itemHtml = itemHtml.Replace("%ASP%", item)
+					itemHtml = itemHtml.Replace("%ASP%", aspName)
 					itemHtml = itemHtml.Replace("%KEYWORD%", userList(currentIndex))
 					itemHtml = itemHtml.Replace("%ITEM%", body)
 					Dim paging As String = ""
